@@ -49,7 +49,7 @@ Public Class Form1
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         p2 = New Bitmap(p1.Width, p1.Height, Imaging.PixelFormat.Format24bppRgb)
         Dim g As Graphics = Graphics.FromImage(p2)
-        g.DrawImage(p1, 0, 0)
+        g.DrawImage(p1, 0, 0, p1.Width, p1.Height)
         g.Dispose()
         PictureBox2.Image = p2
     End Sub
