@@ -29,6 +29,7 @@ Public Class Form1
     End Sub
 
     Private Sub SaveP2(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
+        If p2 Is Nothing Then Exit Sub
         Dim sfd As New SaveFileDialog
         sfd.Filter = "Bitmap|*.bmp|Jpeg|*.jpg|PNG Format|*.png"
         sfd.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
@@ -47,6 +48,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        If p1 Is Nothing Then Exit Sub
         p2 = New Bitmap(p1.Width, p1.Height, Imaging.PixelFormat.Format24bppRgb)
         Dim g As Graphics = Graphics.FromImage(p2)
         g.DrawImage(p1, 0, 0, p1.Width, p1.Height)
@@ -55,11 +57,13 @@ Public Class Form1
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        If p1 Is Nothing Then Exit Sub
         p2 = GrayscaleIt(p1, 0.33, 0.33, 0.33)
         PictureBox2.Image = p2
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        If p1 Is Nothing Then Exit Sub
         p2 = GrayscaleIt(p1, 0.3, 0.59, 0.11)
         PictureBox2.Image = p2
     End Sub
@@ -94,6 +98,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        If p1 Is Nothing OrElse p3 Is Nothing Then Exit Sub
         Dim t As TimeSpan = Now.TimeOfDay
         Dim percent As Integer = 0
         Dim b As Bitmap
@@ -144,6 +149,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
+        If p1 Is Nothing OrElse p3 Is Nothing Then Exit Sub
         Dim T As TimeSpan = Now.TimeOfDay
         Dim Perc As Integer
         Dim percent As Integer = 0
@@ -247,7 +253,8 @@ Public Class Form1
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-        ' Text that is not a number makes CSng throw.
+        ' Nothing happens until an image is loaded and each box holds a number.
+        If p1 Is Nothing OrElse Not (IsNumeric(TextBox1.Text) AndAlso IsNumeric(TextBox2.Text) AndAlso IsNumeric(TextBox3.Text)) Then Exit Sub
         p2 = GrayscaleIt(p1, CSng(TextBox1.Text), CSng(TextBox2.Text), CSng(TextBox3.Text))
         PictureBox2.Image = p2
     End Sub

@@ -76,7 +76,14 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub CopyMakesA24BitImage()
+        ' With no image loaded, and with no second image for Colorize, the buttons give no result.
+        For Each button As Button In {form.Button3, form.Button4, form.Button5, form.Button10}
+            button.PerformClick()
+        Next
         Choose(form.Button1, Picture("c.png", 2, 2, Imaging.PixelFormat.Format32bppArgb, Color.FromArgb(100, 200, 40)))
+        form.Button6.PerformClick()
+        form.Button11.PerformClick()
+        Assert.Null(Result())
         form.Button3.PerformClick()
         Assert.Equal(Imaging.PixelFormat.Format24bppRgb, Result().PixelFormat)
         Assert.Equal(Color.FromArgb(100, 200, 40).ToArgb(), Result().GetPixel(1, 1).ToArgb())
@@ -104,8 +111,10 @@ Public Class Form1Tests
         form.TextBox2.Text = "1"
         form.TextBox3.Text = "0"
         Assert.Equal(Color.FromArgb(200, 200, 200), GrayOf(form.Button10))
-        form.TextBox2.Text = "one"
-        Assert.Throws(Of InvalidCastException)(Sub() form.Button10.PerformClick())
+        Dim shown As Bitmap = Result()
+        form.TextBox2.Text = ""
+        form.Button10.PerformClick()
+        Assert.Same(shown, Result())
     End Sub
 
     <Theory>
@@ -113,6 +122,8 @@ Public Class Form1Tests
     <InlineData(2, "ÿØ")>
     <InlineData(3, "‰PNG")>
     Public Sub SaveWritesTheChosenFileType(fileType As Integer, magic As String)
+        Choose(form.Button2, IO.Path.Combine(folder, "saved.gif"), fileType)
+        Assert.Empty(IO.Directory.GetFiles(folder, "saved*"))
         Choose(form.Button1, Picture("s.png", 2, 2, Imaging.PixelFormat.Format24bppRgb, Color.Green))
         form.Button3.PerformClick()
         Choose(form.Button2, IO.Path.Combine(folder, "saved.gif"), fileType)
