@@ -8,8 +8,11 @@ Public Class Form1
         ofd.Filter = "Valid Images|*.bmp;*.jpg;*.jpeg;*.gif;*.png;*.ico"
         ofd.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
         If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
-            p1 = Bitmap.FromFile(ofd.FileName)
+            Dim old As Bitmap = p1
+            ' Read from a copy of the bytes, so the file is not held open and can be overwritten.
+            p1 = Bitmap.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(ofd.FileName)))
             PictureBox1.Image = p1
+            If old IsNot Nothing Then old.Dispose()
             ' This is the zoom the 300-pixel box shows. For example, a 600-pixel-wide image
             ' displays at 50%.
             Label1.Text = p1.Width & " x " & p1.Height & " pixel.  " & System.Math.Floor(FileLen(ofd.FileName) / 1024) & " KB.  " & [Enum].GetName(p1.PixelFormat.[GetType](), p1.PixelFormat) + ".  " + System.Math.Floor(30000 / System.Math.Max(p1.Width, p1.Height)).ToString + "%"
@@ -21,8 +24,10 @@ Public Class Form1
         ofd.Filter = "Valid Images|*.bmp;*.jpg;*.jpeg;*.gif;*.png;*.ico"
         ofd.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
         If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
-            p3 = Bitmap.FromFile(ofd.FileName)
+            Dim old As Bitmap = p3
+            p3 = Bitmap.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(ofd.FileName)))
             PictureBox3.Image = p3
+            If old IsNot Nothing Then old.Dispose()
             ' PictureBox3 is 200 pixels, hence 20000. For example, 400 pixels gives 50%.
             Label1.Text = p3.Width & " x " & p3.Height & " pixel.  " & System.Math.Floor(FileLen(ofd.FileName) / 1024) & " KB.  " & [Enum].GetName(p3.PixelFormat.[GetType](), p3.PixelFormat) + ".  " + System.Math.Floor(20000 / System.Math.Max(p3.Width, p3.Height)).ToString + "%"
         End If
@@ -85,6 +90,7 @@ Public Class Form1
         g.DrawImage(b, New Rectangle(0, 0, b.Width, b.Height), 0,
                         0, b.Width, b.Height, GraphicsUnit.Pixel, cm)
         g.Dispose()
+        cm.Dispose()
         Return result
     End Function
 
@@ -104,6 +110,8 @@ Public Class Form1
         Dim b As Bitmap
         Dim duplicateCounter As Integer = 0
         Dim pp As Integer
+        ' The window takes no clicks until the result is shown, since DoEvents would run them mid-loop.
+        Me.Enabled = False
         Label5.Text = "assimilate ..."
         ' DoEvents lets the label repaint before the long loop blocks the UI thread.
         Application.DoEvents()
@@ -128,6 +136,7 @@ Public Class Form1
             ' 100 times per loop.
             If Not pp = percent Then percent = pp : ProgressBar1.Value = percent : Application.DoEvents()
         Next
+        b.Dispose()
         rr("Duplicates:" & duplicateCounter)
         rr("Dic Lenght:" & d.Count)
         Label5.Text = "Find Same`s ..."
@@ -146,6 +155,7 @@ Public Class Form1
         t = Now.TimeOfDay - t
         Label6.Text = t.Minutes & ":" & t.Seconds & "." & t.Milliseconds
         PictureBox2.Image = p2
+        Me.Enabled = True
     End Sub
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
@@ -158,6 +168,7 @@ Public Class Form1
         Dim Sam1(p1.Width, p1.Height) As Color
         Dim Sam2(p3.Width, p3.Height) As Color
         Dim Sam3(p3.Width, p3.Height) As Color
+        Me.Enabled = False
         Label5.Text = "Load Pic ..."
         Application.DoEvents()
         For x As Integer = 0 To p1.Width - 1
@@ -250,6 +261,7 @@ Public Class Form1
         T = Now.TimeOfDay - T
         Label6.Text = T.Minutes & ":" & T.Seconds & "." & T.Milliseconds
         PictureBox2.Image = p2
+        Me.Enabled = True
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
