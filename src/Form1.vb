@@ -137,8 +137,8 @@ Public Class Form1
             If Not pp = percent Then percent = pp : ProgressBar1.Value = percent : Application.DoEvents()
         Next
         b.Dispose()
-        rr("Duplicates:" & duplicateCounter)
-        rr("Dic Lenght:" & d.Count)
+        AddMessage("Duplicates:" & duplicateCounter)
+        AddMessage("Dic Lenght:" & d.Count)
         Label5.Text = "Find Same`s ..."
         Application.DoEvents()
         percent = 0
@@ -218,8 +218,8 @@ Public Class Form1
             Perc = CInt((x * 100) / p3.Width)
             If Not Perc = percent Then percent = Perc : ProgressBar1.Value = percent : Application.DoEvents()
         Next
-        rr("Duplicates:" & duplicateCounter)
-        rr("Dic Lenght:" & d.Count)
+        AddMessage("Duplicates:" & duplicateCounter)
+        AddMessage("Dic Lenght:" & d.Count)
         p2 = New Bitmap(p1.Width, p1.Height, Imaging.PixelFormat.Format24bppRgb)
         Label5.Text = "Find Same`s ..."
         Application.DoEvents()
@@ -234,7 +234,7 @@ Public Class Form1
             Perc = CInt((x * 100) / p1.Width)
             If Not Perc = percent Then percent = Perc : ProgressBar1.Value = percent : Application.DoEvents()
         Next
-        rr(m.Count & " Left")
+        AddMessage(m.Count & " Left")
         Label5.Text = "Find <-> ..."
         Application.DoEvents()
         ' This pass costs m.Count × dA.Length distance checks. For example, 10,000 misses against
@@ -270,7 +270,7 @@ Public Class Form1
         p2 = GrayscaleIt(p1, CSng(TextBox1.Text), CSng(TextBox2.Text), CSng(TextBox3.Text))
         PictureBox2.Image = p2
     End Sub
-    Private Sub rr(ByVal s As String)
+    Private Sub AddMessage(ByVal s As String)
         ListBox1.Items.Add(s)
         ' Selecting the last item scrolls the list to the newest message.
         ListBox1.SelectedIndex = ListBox1.Items.Count - 1
