@@ -242,19 +242,19 @@ Public Class Form1
         Dim dA() As KeyValuePair(Of Color, Color) = d.ToArray
         percent = 0
         For i As Integer = 0 To m.Count - 1
-            ' 1000 is above any reachable diff, so the first entry always sets pi. The strict <
+            ' 1000 is above any reachable diff, so the first entry always sets nearest. The strict <
             ' keeps the earliest entry on ties.
             Dim Smallest As Single = 1000
-            Dim pi As Integer
+            Dim nearest As Integer
             Dim diff As Single
             For i3 As Integer = 0 To dA.Length - 1
                 ' The bytes are widened with CShort before subtracting, since Byte minus Byte
                 ' stays Byte and would overflow when the key is darker. Each gap is weighted 0.33,
                 ' so the largest possible diff is 255 × 0.99 ≈ 252.45.
                 diff = CSng(Math.Abs(CShort(dA(i3).Key.R) - Sam1(m(i).X, m(i).Y).R) * (0.33) + (Math.Abs(CShort(dA(i3).Key.G) - Sam1(m(i).X, m(i).Y).G)) * (0.33) + (Math.Abs(CShort(dA(i3).Key.B) - Sam1(m(i).X, m(i).Y).B)) * (0.33))
-                If diff < Smallest Then Smallest = diff : pi = i3
+                If diff < Smallest Then Smallest = diff : nearest = i3
             Next
-            p2.SetPixel(m(i).X, m(i).Y, dA(pi).Value)
+            p2.SetPixel(m(i).X, m(i).Y, dA(nearest).Value)
             Perc = CInt((i * 100) / m.Count)
             If Not Perc = percent Then percent = Perc : ProgressBar1.Value = percent : Application.DoEvents()
         Next
