@@ -143,7 +143,6 @@ Public Class Form1
         Application.DoEvents()
         percent = 0
         p2 = New Bitmap(p1.Width, p1.Height, Imaging.PixelFormat.Format24bppRgb)
-        Dim m As New List(Of Point)
         For x As Integer = 0 To p1.Width - 1
             For y As Integer = 0 To p1.Height - 1
                 ' Pixels with no exact gray match are left as the new bitmap created them.
