@@ -15,7 +15,7 @@ Public Class Form1
             If old IsNot Nothing Then old.Dispose()
             ' This is the zoom the 300-pixel box shows. For example, a 600-pixel-wide image
             ' displays at 50%.
-            Label1.Text = p1.Width & " x " & p1.Height & " pixel.  " & System.Math.Floor(FileLen(ofd.FileName) / 1024) & " KB.  " & [Enum].GetName(p1.PixelFormat.[GetType](), p1.PixelFormat) + ".  " + System.Math.Floor(30000 / System.Math.Max(p1.Width, p1.Height)).ToString + "%"
+            Label1.Text = p1.Width & " x " & p1.Height & " pixel.  " & System.Math.Floor(FileLen(ofd.FileName) / 1024) & " KB.  " & [Enum].GetName(p1.PixelFormat.GetType(), p1.PixelFormat) + ".  " + System.Math.Floor(30000 / System.Math.Max(p1.Width, p1.Height)).ToString + "%"
         End If
     End Sub
 
@@ -29,7 +29,7 @@ Public Class Form1
             PictureBox3.Image = p3
             If old IsNot Nothing Then old.Dispose()
             ' PictureBox3 is 200 pixels, hence 20000. For example, 400 pixels gives 50%.
-            Label1.Text = p3.Width & " x " & p3.Height & " pixel.  " & System.Math.Floor(FileLen(ofd.FileName) / 1024) & " KB.  " & [Enum].GetName(p3.PixelFormat.[GetType](), p3.PixelFormat) + ".  " + System.Math.Floor(20000 / System.Math.Max(p3.Width, p3.Height)).ToString + "%"
+            Label1.Text = p3.Width & " x " & p3.Height & " pixel.  " & System.Math.Floor(FileLen(ofd.FileName) / 1024) & " KB.  " & [Enum].GetName(p3.PixelFormat.GetType(), p3.PixelFormat) + ".  " + System.Math.Floor(20000 / System.Math.Max(p3.Width, p3.Height)).ToString + "%"
         End If
     End Sub
 
@@ -250,7 +250,7 @@ Public Class Form1
                 ' The bytes are widened with CShort before subtracting, since Byte minus Byte
                 ' stays Byte and would overflow when the key is darker. Each gap is weighted 0.33,
                 ' so the largest possible diff is 255 × 0.99 ≈ 252.45.
-                diff = CSng(Math.Abs(CShort(dA(i3).Key.R) - Sam1(m(i).X, m(i).Y).R) * (0.33) + (Math.Abs(CShort(dA(i3).Key.G) - Sam1(m(i).X, m(i).Y).G)) * (0.33) + (Math.Abs(CShort(dA(i3).Key.B) - Sam1(m(i).X, m(i).Y).B)) * (0.33))
+                diff = Math.Abs(CShort(dA(i3).Key.R) - Sam1(m(i).X, m(i).Y).R) * 0.33 + Math.Abs(CShort(dA(i3).Key.G) - Sam1(m(i).X, m(i).Y).G) * 0.33 + Math.Abs(CShort(dA(i3).Key.B) - Sam1(m(i).X, m(i).Y).B) * 0.33
                 If diff < Smallest Then Smallest = diff : nearest = i3
             Next
             p2.SetPixel(m(i).X, m(i).Y, dA(nearest).Value)
